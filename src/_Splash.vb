@@ -1,0 +1,17 @@
+Partial Public Class _Splash
+    Private Sub frmSplash_Load(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
+        Timer1.Interval = 5000
+        Timer1.Enabled = True
+        Timer1.Enabled = True
+        Description.Text = ProductDesc
+        TypeVer.Text = ProductType & " " & ProductVer
+        PictureBox2.Image = Image.FromFile(App & "\splash.jpg")
+    End Sub
+    Private Sub Timer1_Tick(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Timer1.Tick
+        ' Stopped before the modal ShowDialog, otherwise the timer would keep firing every 5
+        ' seconds inside the dialog's message loop.
+        Timer1.Stop()
+        Hide()
+        Main_Ins.ShowDialog()
+    End Sub
+End Class
