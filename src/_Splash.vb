@@ -5,7 +5,7 @@ Partial Public Class _Splash
         Timer1.Enabled = True
         Description.Text = ProductDesc
         TypeVer.Text = ProductType & " " & ProductVer
-        PictureBox2.Image = Image.FromFile(App & "\splash.jpg")
+        PictureBox2.Image = Image.FromFile(IO.Path.Combine(App, "splash.jpg"))
     End Sub
     Private Sub Timer1_Tick(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Timer1.Tick
         ' Stopped before the modal ShowDialog, otherwise the timer would keep firing every 5
@@ -13,5 +13,6 @@ Partial Public Class _Splash
         Timer1.Stop()
         Hide()
         Main_Ins.ShowDialog()
+        Close()
     End Sub
 End Class
