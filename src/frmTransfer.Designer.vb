@@ -23,6 +23,7 @@ Partial Class frmTransfer
     Friend WithEvents btnPS As System.Windows.Forms.Button
     Friend WithEvents btnTransfer As System.Windows.Forms.Button
     Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnUnit As System.Windows.Forms.Button
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents ofdKP As System.Windows.Forms.OpenFileDialog
     Friend WithEvents sfdPS As System.Windows.Forms.SaveFileDialog
@@ -49,6 +50,7 @@ Partial Class frmTransfer
         Me.Label5 = New System.Windows.Forms.Label
         Me.btnTransfer = New System.Windows.Forms.Button
         Me.btnExit = New System.Windows.Forms.Button
+        Me.btnUnit = New System.Windows.Forms.Button
         Me.pbCPTOPS = New System.Windows.Forms.ProgressBar
         Me.ofdKP = New System.Windows.Forms.OpenFileDialog
         Me.sfdPS = New System.Windows.Forms.SaveFileDialog
@@ -173,6 +175,15 @@ Partial Class frmTransfer
         Me.btnExit.TabIndex = 10
         Me.btnExit.Text = "C&lose"
         '
+        'btnUnit
+        '
+        Me.btnUnit.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnUnit.Location = New System.Drawing.Point(254, 194)
+        Me.btnUnit.Name = "btnUnit"
+        Me.btnUnit.Size = New System.Drawing.Size(116, 28)
+        Me.btnUnit.TabIndex = 12
+        Me.btnUnit.Text = "&Units"
+        '
         'pbCPTOPS
         '
         Me.pbCPTOPS.Location = New System.Drawing.Point(12, 150)
@@ -196,6 +207,7 @@ Partial Class frmTransfer
         Me.ClientSize = New System.Drawing.Size(624, 227)
         Me.Controls.Add(Me.pbCPTOPS)
         Me.Controls.Add(Me.btnExit)
+        Me.Controls.Add(Me.btnUnit)
         Me.Controls.Add(Me.btnTransfer)
         Me.Controls.Add(Me.GroupBox1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D

@@ -59,6 +59,10 @@ Partial Class frmTransfer
 
     End Sub
 
+    Private Sub btnUnit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnit.Click
+        My.Forms.frmUnit.ShowDialog()
+    End Sub
+
     Public Function Transfer()
 
         ' CheckInput deletes and recreates the output and log files, so it must pass before any
