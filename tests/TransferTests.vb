@@ -58,6 +58,7 @@ Public Class TransferTests
         Globals.Main()
         timer.Dispose()
         Assert.True(splashSeen)
+        ' Main takes the first argument of the command line, here the runner's, as the model.
         Assert.Equal(Environment.GetCommandLineArgs()(1), modelBox)
     End Sub
 
