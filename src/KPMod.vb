@@ -43,7 +43,7 @@ Public Class KPMod
     ' What the deck does not carry, named in the log
     Public NotTranslated As New List(Of String)
 
-    Private Shared Function Text(br As IO.BinaryReader, enc As Text.Encoding, length As Integer) As String
+    Friend Shared Function Text(br As IO.BinaryReader, enc As Text.Encoding, length As Integer) As String
         Return enc.GetString(br.ReadBytes(length)).Trim(" "c, Chr(0))
     End Function
 

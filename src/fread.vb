@@ -4,8 +4,8 @@ Public Module fread
         value = BiRead.ReadInt32()
     End Sub
 
-    ' Text of a fixed length, padded with spaces or NULs.
+    ' Text of a fixed length, read as KPMod reads the model's texts.
     Public Sub Read(ByRef value As String, length As Integer)
-        value = BytEnc.GetString(BiRead.ReadBytes(length)).Trim(" "c, Chr(0))
+        value = KPMod.Text(BiRead, BytEnc, length)
     End Sub
 End Module
