@@ -26,6 +26,8 @@ Public Class ReadWrite
                 ' The upper bound i keeps one spare element past the row written at i - 1.
                 ' After the first row HangerRep has indices 0 and 1, and the row sits in 0.
                 ReDim Preserve HangerRep(i)
+                ' A row short of the ten fields reads its missing values as non-numeric.
+                If ArrLine.GetUpperBound(0) < 9 Then ReDim Preserve ArrLine(9)
                 HangerRep(i - 1).Node = ArrLine(0)
                 ' A non-numeric count defaults to 1; non-numeric rates, travels and loads
                 ' below default to 0.
@@ -46,6 +48,7 @@ Public Class ReadWrite
             End If
         Loop
         FileClose(2)
+        Return True
     End Function
     ''' <summary>
     ''' Every reader below shares BiRead and consumes the file in sequence, so the call order

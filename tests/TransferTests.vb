@@ -21,11 +21,12 @@ Public Class TransferTests
     End Sub
 
     ' Writes the sample model and its hanger report and transfers them as the window does.
-    Private Function Run(Optional thermal As Integer = 2, Optional accZ As Single = 0.1F) As List(Of String)
+    Private Function Run(Optional thermal As Integer = 2, Optional accZ As Single = 0.1F, Optional deckName As String = "m.fre", Optional hangerRow As String = "") As List(Of String)
         SampleModel.Write(Model, 1210, thermal, accZ)
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sample.csv"), IO.Path.ChangeExtension(Model, "csv"), True)
+        IO.File.AppendAllText(IO.Path.ChangeExtension(Model, "csv"), hangerRow)
         Transfer_Ins.txtKPfile.Text = Model
-        Transfer_Ins.txtPSfile.Text = Deck
+        Transfer_Ins.txtPSfile.Text = IO.Path.Combine(Folder, deckName)
         Return Boxes.Answered(Sub() Transfer_Ins.Transfer())
     End Function
 
@@ -111,6 +112,13 @@ Public Class TransferTests
         Assert.Contains("GROU GR=6010 C1=3 C2=5000 ME=2 TI=/Thermal/", Output("m.pos"))
         Assert.Contains("GROU GR=6020  C1=51 TI=/Seismic/", Output("m.pos"))
         AssertGroupsDefined()
+    End Sub
+
+    ' A report row with fewer than ten fields is still a hanger row; its missing values are 0.
+    <Fact>
+    Public Sub ShortHangerRowReadsAsZeros()
+        Run(hangerRow:="50,1,Variable,B-268,8,90")
+        Assert.Contains("HANG PT=50 SR=90 HL=0 CL=0", Output("m.fre"))
     End Sub
 
     <Fact>
