@@ -167,8 +167,8 @@ Public Class ReadWrite
     Public Function WriteFreFile(FileName As String) As Boolean
         fsFreFile = New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Write)
         FreFileWriter = New System.IO.StreamWriter(fsFreFile)
-        ' Every ".fre" in the path is replaced, e.g. "model.fre" becomes "model_CPTOPS.log".
-        Dim LogFileName As String = FileName.Replace(".fre", "_CPTOPS.log")
+        ' The extension is replaced, e.g. "model.fre" becomes "model_CPTOPS.log".
+        Dim LogFileName As String = IO.Path.ChangeExtension(FileName, Nothing) & "_CPTOPS.log"
         fsLogFile = New System.IO.FileStream(LogFileName, IO.FileMode.Open, IO.FileAccess.Write)
         LogFileWriter = New System.IO.StreamWriter(fsLogFile)
         ' Cards are written in deck order; the increments only advance the progress bar.
@@ -203,7 +203,7 @@ Public Class ReadWrite
     ''' </summary>
     Public Function WritePOSTRFile(FileName As String) As Boolean
         Try
-            Dim PostrName As String = FileName.Replace(".fre", ".pos")
+            Dim PostrName As String = IO.Path.ChangeExtension(FileName, "pos")
             Dim fsPostrFile As New System.IO.FileStream(PostrName, IO.FileMode.Create, IO.FileAccess.Write)
             Dim PostrWriter As New System.IO.StreamWriter(fsPostrFile)
             Dim Str As String = ""

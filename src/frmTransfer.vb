@@ -86,7 +86,7 @@ Partial Class frmTransfer
 
 
         ' The hanger report is expected beside the model, e.g. C:\jobs\a.mod gives C:\jobs\a.csv.
-        hanger_file = txtKPfile.Text.Replace(".mod", ".csv")
+        hanger_file = Path.ChangeExtension(txtKPfile.Text, "csv")
 
         bReturnStatus = read_write_file.ReadHangerReport(hanger_file)
 
@@ -104,9 +104,13 @@ Partial Class frmTransfer
 
         bReturnStatus = read_write_file.WritePOSTRFile(txtPSfile.Text)
 
+        If (bReturnStatus = False) Then
+            Exit Function
+        End If
+
         Dim logFile As String
 
-        logFile = txtPSfile.Text.Replace(".fre", "_CPTOPS.log")
+        logFile = Path.ChangeExtension(txtPSfile.Text, Nothing) & "_CPTOPS.log"
 
         If arguments(0) <> "" Then
 
@@ -169,7 +173,7 @@ Partial Class frmTransfer
 
         ' This must derive the log name the same way Transfer does, e.g. out.fre gives
         ' out_CPTOPS.log, so a stale log is removed.
-        sPath1 = sPath.Replace(".fre", "_CPTOPS.log")
+        sPath1 = Path.ChangeExtension(sPath, Nothing) & "_CPTOPS.log"
 
         If File.Exists(sPath) Then
             File.Delete(sPath)
@@ -180,7 +184,7 @@ Partial Class frmTransfer
             File.Delete(sPath1)
         End If
 
-        Dim fs As FileStream
+        Dim fs As FileStream = Nothing
         Dim fs1 As FileStream
 
         Try
@@ -200,6 +204,7 @@ Partial Class frmTransfer
 
         Catch ex As IOException
 
+            If fs IsNot Nothing Then fs.Close()
             MessageBox.Show(ex.Message, product_name, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             CheckInput = False

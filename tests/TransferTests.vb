@@ -121,6 +121,16 @@ Public Class TransferTests
         Assert.Contains("HANG PT=50 SR=90 HL=0 CL=0", Output("m.fre"))
     End Sub
 
+    ' A deck name typed without .fre gets its own log and .pos beside it.
+    <Fact>
+    Public Sub DeckNameWithoutExtension()
+        Assert.Contains("successfully translated", Assert.Single(Run(deckName:="m")))
+        Assert.EndsWith("ENDP" & Environment.NewLine, Output("m"))
+        Assert.Contains("HANG PT=20 ", Output("m"))
+        Assert.Contains("Not translated", Output("m_CPTOPS.log"))
+        Assert.Contains("GROU GR=6000", Output("m.pos"))
+    End Sub
+
     <Fact>
     Public Sub UnitsDialogSetsUsaOutput()
         Dim units As New frmUnit
