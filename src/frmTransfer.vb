@@ -202,7 +202,7 @@ Partial Class frmTransfer
             CheckInput = False
             Exit Function
 
-        Catch ex As IOException
+        Catch ex As Exception When TypeOf ex Is IOException Or TypeOf ex Is UnauthorizedAccessException
 
             If fs IsNot Nothing Then fs.Close()
             MessageBox.Show(ex.Message, product_name, MessageBoxButtons.OK, MessageBoxIcon.Error)
