@@ -1,4 +1,3 @@
-Imports System.Xml.Serialization
 Imports System.IO
 
 Partial Class frmTransfer
