@@ -2,7 +2,6 @@ Partial Public Class _Splash
     Private Sub frmSplash_Load(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
         Timer1.Interval = 5000
         Timer1.Enabled = True
-        Timer1.Enabled = True
         Description.Text = ProductDesc
         TypeVer.Text = ProductType & " " & ProductVer
         PictureBox2.Image = Image.FromFile(IO.Path.Combine(App, "splash.jpg"))
