@@ -1,5 +1,5 @@
 Partial Public Class _Splash
-    Private Sub frmSplash_Load(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
+    Private Sub _Splash_Load(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
         Timer1.Interval = 5000
         Timer1.Enabled = True
         Description.Text = ProductDesc
